@@ -23,6 +23,7 @@ Public Class Form1Tests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         _Form.Dispose()
+        ' Lets the window go from the display, so that the End test finds only the program's.
         Application.DoEvents()
         Directory.Delete(_Top, True)
     End Sub
