@@ -81,9 +81,9 @@ Public Class Form1
         Dim _Folder As String
         Dim _ColHd As ColumnHeader
 
-        ' A path containing ".zip" in any case returns before the list is cleared, so the previous
-        ' results stay on screen.
-        If _CurFold.ToLower.IndexOf(".zip") > -1 Then '20060518
+        ' With no folder picked yet, or a path containing ".zip" in any case, it returns before the
+        ' list is cleared, so the previous results stay on screen.
+        If _CurFold Is Nothing OrElse _CurFold.ToLower.IndexOf(".zip") > -1 Then '20060518
             Return
         End If
 
@@ -156,8 +156,8 @@ Public Class Form1
 
         If Trim(_TB.Text) <> "" Then
             ' The suggested file name comes from the first filter entry of the last Start click.
-            ' For example, "txt,log" gives "txt.csv".
-            _SFD.FileName = _ExtList(0) & ".csv"
+            ' For example, "txt,log" gives "txt.csv". Before the first Start there is none.
+            If _ExtList IsNot Nothing Then _SFD.FileName = _ExtList(0) & ".csv"
         End If
 
         If _RB_SQ.Checked = True Then '20100529
@@ -192,10 +192,11 @@ Public Class Form1
                 Else
                     ' The CSV order puts FullPath fourth, ahead of Size, which differs from the
                     ' list columns. Commas are removed from Size, so "1,234" is written as 1234.
-                    _FST.WriteLine(_Dlm & _CurRow.SubItems(0).Text & _Dlm & "," & _
-                                   _Dlm & _CurRow.SubItems(1).Text & _Dlm & "," & _
-                                   _Dlm & _CurRow.SubItems(2).Text & _Dlm & "," & _
-                                   _Dlm & _CurRow.SubItems(5).Text & _Dlm & "," & _
+                    ' The quote inside a value is doubled, so with ' the name it's is written as 'it''s'.
+                    _FST.WriteLine(_Dlm & _CurRow.SubItems(0).Text.Replace(_Dlm, _Dlm & _Dlm) & _Dlm & "," & _
+                                   _Dlm & _CurRow.SubItems(1).Text.Replace(_Dlm, _Dlm & _Dlm) & _Dlm & "," & _
+                                   _Dlm & _CurRow.SubItems(2).Text.Replace(_Dlm, _Dlm & _Dlm) & _Dlm & "," & _
+                                   _Dlm & _CurRow.SubItems(5).Text.Replace(_Dlm, _Dlm & _Dlm) & _Dlm & "," & _
                                    _Dlm & _CurRow.SubItems(3).Text.Replace(",", "") & _Dlm & "," & _
                                    _Dlm & _CurRow.SubItems(4).Text & _Dlm) '20060701
                 End If                                                     '20100529
@@ -234,10 +235,14 @@ Public Class Form1
             ' progress.
             _StsMsg.Text = _Folder
             _Sts.Refresh()
-            For Each _File In System.IO.Directory.GetFiles(_SubFolder)
-                _MkList(_File)
-            Next
-            _GetSubfolders(_SubFolder) 'さらにサブフォルダを再帰処理
+            Try
+                For Each _File In System.IO.Directory.GetFiles(_SubFolder)
+                    _MkList(_File)
+                Next
+                _GetSubfolders(_SubFolder) 'さらにサブフォルダを再帰処理
+            Catch ex As UnauthorizedAccessException
+                ' A folder that can't be read is skipped, and the walk goes on.
+            End Try
         Next
     End Sub
     '-----------------------------------------------------------------------------

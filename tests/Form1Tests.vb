@@ -48,6 +48,11 @@ Public Class Form1Tests
         Return String.Join(" ", _Col(1).Split(" "c).OrderBy(Function(n) n, StringComparer.Ordinal))
     End Function
 
+    ' Sets the file-system user of this thread alone, which the form's handlers run on.
+    <DllImport("libc")>
+    Private Shared Function setfsuid(ByVal _Uid As Integer) As Integer
+    End Function
+
     Private Sub _Raise(ByVal _Ctl As Control, ByVal _On As String, ByVal _Args As EventArgs)
         _Ctl.GetType().GetMethod(_On, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(_Ctl, {_Args})
     End Sub
@@ -97,10 +102,26 @@ Public Class Form1Tests
         Assert.Equal("a.txt d.txt 日本.txt", _List("t?t"))
         Assert.Equal("e.cfg rep1.cpp report.csv", _List("c*"))
         Assert.Equal("rep1.cpp report.csv", _List("rep*.c*"))
+        ' A subfolder that can't be read is skipped. Root reads every folder, so the listing runs
+        ' as the user nobody.
+        _Put("locked/f.txt", 1)
+        Process.Start("chmod", "000 " & Path.Combine(_Top, "locked")).WaitForExit()
+        setfsuid(65534)
+        Try
+            Assert.Equal("a.txt c.log d.txt e.cfg noext rep1.cpp report.csv 日本.txt", _List(""))
+        Finally
+            setfsuid(0)
+            Process.Start("chmod", "700 " & Path.Combine(_Top, "locked")).WaitForExit()
+        End Try
         _Form._CkBx_Sub.Checked = False
         Assert.Equal("a.txt c.log noext rep1.cpp report.csv 日本.txt", _List(""))
         _Form._TV_Dir.OzSelectedDirectory = Path.Combine(_Top, "arch.zip")
         Assert.Equal("a.txt c.log noext rep1.cpp report.csv 日本.txt", _List(""))
+        ' Start before a folder is picked lists nothing.
+        Using _New As New PrideRio.Form1
+            _Raise(_New._B_Str, "OnClick", EventArgs.Empty)
+            Assert.Equal(0, _New._LV.Items.Count)
+        End Using
     End Sub
 
     <Fact>
@@ -129,44 +150,48 @@ Public Class Form1Tests
         Assert.True(File.Exists(_Script & ".started"))
     End Sub
 
-    ' Write through the save dialog, which gets _Out's folder before the name it suggests.
-    Private Function _Write(ByVal _Out As String, ByVal _Enc As Text.Encoding) As String()
+    ' Write through the save dialog as _Out/out.csv; the dialog must suggest _Suggest.
+    Private Function _Write(ByVal _Out As String, ByVal _Enc As Text.Encoding, _
+                            Optional ByVal _Suggest As String = "txt.csv") As String()
         Dim _Timer As New Timer With {.Interval = 200}
         Dim _Name As String = ""
         AddHandler _Timer.Tick, Sub()
                                     Dim _Dlg As Form = Application.OpenForms(Application.OpenForms.Count - 1)
                                     _Timer.Stop()
                                     _Name = _Dlg.ActiveControl.Text
-                                    _Dlg.ActiveControl.Text = Path.Combine(_Out, _Name)
+                                    _Dlg.ActiveControl.Text = Path.Combine(_Out, "out.csv")
                                     _Dlg.AcceptButton.PerformClick()
                                 End Sub
         Directory.CreateDirectory(_Out)
         _Timer.Start()
         _Form._B_Wrt.PerformClick()
-        Assert.Equal("txt.csv", _Name)
-        Return File.ReadAllLines(Path.Combine(_Out, _Name), _Enc).OrderBy(Function(l) l, StringComparer.Ordinal).ToArray()
+        Assert.Equal(_Suggest, _Name)
+        Return File.ReadAllLines(Path.Combine(_Out, "out.csv"), _Enc).OrderBy(Function(l) l, StringComparer.Ordinal).ToArray()
     End Function
 
     Private Function _Row(ByVal _Name As String, ByVal _Q As String) As String
         Dim _File As String = Path.Combine(_Top, _Name)
         Return String.Join(",", {"txt", Path.GetFileName(_File), Path.GetDirectoryName(_File), _File, _
                                  New FileInfo(_File).Length.ToString, _
-                                 File.GetLastWriteTime(_File).ToString("yyyy/MM/dd HH:mm:ss")}.Select(Function(v) _Q & v & _Q))
+                                 File.GetLastWriteTime(_File).ToString("yyyy/MM/dd HH:mm:ss")}.Select(Function(v) _Q & v.Replace(_Q, _Q & _Q) & _Q))
     End Function
 
     <Fact>
     Public Sub Write_SavesTheListAsCsv()
         Dim _SJis As Text.Encoding = Text.Encoding.GetEncoding(932)
+        _Form._TB.Text = "txt"
+        Assert.Equal({"Ext,FileName,Path,FullPath,Size,DateTime"}, _Write(Path.Combine(_Top, "o0"), _SJis, ""))
+        _Put("it's.txt", 1)
         _List("txt")
-        Assert.Equal({_Row("a.txt", """"), _Row("sub/d.txt", """"), _Row("日本.txt", """"), _
+        Assert.Equal({_Row("a.txt", """"), _Row("sub/d.txt", """"), _Row("it's.txt", """"), _Row("日本.txt", """"), _
                       "Ext,FileName,Path,FullPath,Size,DateTime"}, _Write(Path.Combine(_Top, "o1"), _SJis))
         _Form._RB_SQ.Checked = True
         _Form._RB_Uni.Checked = True
-        Assert.Equal({_Row("a.txt", "'"), _Row("sub/d.txt", "'"), _Row("日本.txt", "'"), _
+        Assert.Equal({_Row("a.txt", "'"), _Row("sub/d.txt", "'"), _Row("it's.txt", "'"), _Row("日本.txt", "'"), _
                       "Ext,FileName,Path,FullPath,Size,DateTime"}, _Write(Path.Combine(_Top, "o2"), Text.Encoding.UTF8))
         _Form._RB_SJis.Checked = True
         _Form._ChkB_Full.Checked = True
-        Assert.Equal({Path.Combine(_Top, "a.txt"), Path.Combine(_Top, "sub/d.txt"), Path.Combine(_Top, "日本.txt")}, _
+        Assert.Equal({Path.Combine(_Top, "a.txt"), Path.Combine(_Top, "it's.txt"), Path.Combine(_Top, "sub/d.txt"), Path.Combine(_Top, "日本.txt")}, _
                      _Write(Path.Combine(_Top, "o3"), _SJis))
     End Sub
 
