@@ -78,7 +78,7 @@ Public Class Form1
                              ByVal e As System.EventArgs) _
                              Handles _B_Str.Click
 
-        Dim _Folder As String
+        Dim _File As String
         Dim _ColHd As ColumnHeader
 
         ' With no folder picked yet, or a path containing ".zip" in any case, it returns before the
@@ -100,8 +100,8 @@ Public Class Form1
 
         ' Top-folder files are added here. _GetSubfolders then adds files from the subfolders
         ' only, depth-first.
-        For Each _Folder In System.IO.Directory.GetFiles(_CurFold)
-            Call _MkList(_Folder)
+        For Each _File In System.IO.Directory.GetFiles(_CurFold)
+            Call _MkList(_File)
         Next
 
         If _CkBx_Sub.Checked = True Then
