@@ -161,9 +161,9 @@ Public Class Form1
         End If
 
         If _RB_SQ.Checked = True Then '20100529
-            _Dlm = "'"
+            _Dlm = _SQ
         Else
-            _Dlm = Chr(34)
+            _Dlm = _DQ
         End If
 
         If _SFD.ShowDialog() = DialogResult.OK Then
