@@ -253,8 +253,6 @@ Public Class Form1
     '  [Date]        2006/06/08
     '-----------------------------------------------------------------------------
     Public Sub _MkList(ByVal _File As String)
-        Dim _CurNm As String
-        Dim _CurEx As String
         Dim _Ex As String
         Dim i As Integer
         Dim _Flg As Boolean = False
