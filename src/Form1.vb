@@ -206,7 +206,7 @@ Public Class Form1
         End If
     End Sub
     '-----------------------------------------------------------------------------
-    '  [Name]        _TV_Dir_SelectedIndexChanged
+    '  [Name]        _TV_Dir_OzDirectoryChanged
     '  [Arguments]   (in   )  sender          
     '  (in   )  e             
     '  [Return]      なし
@@ -214,9 +214,9 @@ Public Class Form1
     '  [Date]        2006/05/08
     '-----------------------------------------------------------------------------
 
-    Private Sub _TV_Dir_SelectedIndexChanged(ByVal sender As System.Object, _
-                                             ByVal e As OzDirTV.OzDirectoryChangedEventArgs) _
-                                             Handles _TV_Dir.OzDirectoryChanged
+    Private Sub _TV_Dir_OzDirectoryChanged(ByVal sender As System.Object, _
+                                           ByVal e As OzDirTV.OzDirectoryChangedEventArgs) _
+                                           Handles _TV_Dir.OzDirectoryChanged
         _CurFold = _TV_Dir.OzSelectedDirectory
         _StsMsg.Text = _CurFold
     End Sub
